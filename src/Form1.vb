@@ -729,7 +729,9 @@ ErrExit:
                                             ' is given 2 seconds to close before printing starts.
                                             If CompareString(strExt, ".PDF", True) = 0 Then
                                                 WinCap = "AcrobatSDIWindow"
-                                                TopForm = FindWindow(WinCap, vbNullString)
+                                                ' Mono cannot pass Nothing as a String of a Declare,
+                                                ' so "" stands for any window name.
+                                                TopForm = FindWindow(WinCap, "")
                                                 If TopForm <> 0 Then
                                                     PostMessage(TopForm, WM_CLOSE, 0, 0)
 
@@ -744,8 +746,9 @@ ErrExit:
                                             ' success, so a value below 32 is treated as failure.
                                             ' The "print" verb prints through whichever program is
                                             ' associated with the file type, and a show command of
-                                            ' 0 keeps its window hidden.
-                                            iStatus = ShellExecute(0, "print", s_strIXRALIN_DATA(lIXRALIN_RecCnt), vbNullString, "", 0)
+                                            ' 0 keeps its window hidden. "" stands for no
+                                            ' parameters, as Mono cannot pass Nothing here.
+                                            iStatus = ShellExecute(0, "print", s_strIXRALIN_DATA(lIXRALIN_RecCnt), "", "", 0)
                                             If iStatus < 32 Then
                                                 Result = MsgBox("関連付けによるファイルの印刷処理に失敗しました。", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
                                                 GoTo ErrExit
