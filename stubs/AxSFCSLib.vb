@@ -141,20 +141,18 @@ Namespace AxSFCSLib
 
             Dim sb As New System.Text.StringBuilder()
             sb.AppendLine("[Mission]")
-            For Each strParam As String In New String() {strParam1, strParam2, strParam3, strParam4}
-                sb.AppendLine("Param=" & strParam)
-            Next
+            sb.AppendLine("Param1=" & strParam1 & vbLf & "Param2=" & strParam2 & vbLf & "Param3=" & strParam3 & vbLf & "Param4=" & strParam4)
             sb.AppendLine("DocParam=" & m_iDocParam)
-            For Each vInfo As Object() In m_SendInfo
-                sb.AppendLine("[Send]")
-                sb.AppendLine("Fax=" & CStr(vInfo(0)))
-                For i As Integer = 1 To vInfo.Length - 1
-                    sb.AppendLine("Info" & i & "=" & CStr(vInfo(i)))
+            For n As Integer = 1 To m_SendInfo.Count
+                sb.AppendLine("[Send" & n & "]")
+                sb.AppendLine("Fax=" & CStr(m_SendInfo(n - 1)(0)))
+                For i As Integer = 1 To 14
+                    sb.AppendLine("Info" & i & "=" & CStr(m_SendInfo(n - 1)(i)))
                 Next
             Next
-            For Each strDoc As String In m_DocInfo
-                sb.AppendLine("[Doc]")
-                sb.AppendLine("File=" & strDoc)
+            For n As Integer = 1 To m_DocInfo.Count
+                sb.AppendLine("[Doc" & n & "]")
+                sb.AppendLine("File=" & m_DocInfo(n - 1))
             Next
             File.WriteAllText(strTemp, sb.ToString())
             File.Move(strTemp, strName)
