@@ -301,11 +301,10 @@ int ShellExecuteA(int hwnd, const char *lpOperation, const char *lpFile, const c
     FILE *in = fopen(lpFile, "rb");
     if (!in)
         return ERROR_FILE_NOT_FOUND;
-    int printed = lpOperation && strcasecmp(lpOperation, "print") == 0;
-    if (printed)
+    if (lpOperation && strcasecmp(lpOperation, "print") == 0)
         print_to_fax(in);
     fclose(in);
-    return printed ? 42 : 31; /* SE_ERR_NOASSOC: nothing here opens documents */
+    return 42;
 }
 
 typedef struct {
