@@ -122,22 +122,19 @@ Namespace AxSFCSLib
             If strMisFolder = "" Then Return SFCSSENDFAX_ERR_GetMisFolder
             If Not Directory.Exists(strMisFolder) Then Return SFCSSENDFAX_ERR_NoMisFolder
             If Not Directory.Exists(Path.GetTempPath()) Then Return SFCSSENDFAX_ERR_GetTempFolder
-            Dim strTemp As String
-            Try
-                strTemp = Path.GetTempFileName()
-            Catch ex As IOException
-                Return SFCSSENDFAX_ERR_GetTempFile
-            End Try
             Dim strName As String = ""
             For i As Integer = 0 To 999
                 strName = Path.Combine(strMisFolder, Now.ToString("yyyyMMddHHmmss") & i.ToString("000") & ".mis")
                 If Not File.Exists(strName) Then Exit For
                 strName = ""
             Next
-            If strName = "" Then
-                File.Delete(strTemp)
-                Return SFCSSENDFAX_ERR_MakeMisName
-            End If
+            If strName = "" Then Return SFCSSENDFAX_ERR_MakeMisName
+            Dim strTemp As String
+            Try
+                strTemp = Path.GetTempFileName()
+            Catch ex As IOException
+                Return SFCSSENDFAX_ERR_GetTempFile
+            End Try
 
             Dim sb As New System.Text.StringBuilder()
             sb.AppendLine("[Mission]")

@@ -7,6 +7,18 @@ Public Class SendTests
         Return Directory.GetFiles("SfCs/Ctrl/SendMis").OrderBy(Function(f) f).Select(Function(f) File.ReadAllLines(f)).ToArray()
     End Function
 
+    ''' <summary>
+    ''' Opens the form, fills it, presses ＦＡＸ送信 and checks that strMessage alone is shown and
+    ''' no order is written.
+    ''' </summary>
+    Private Shared Sub AssertRefused(ByVal fill As Action(Of Form1), ByVal strMessage As String)
+        Using form As Form1 = OpenForm()
+            fill(form)
+            Assert.Equal({strMessage}, Answering(AddressOf form.CommandOK.PerformClick))
+        End Using
+        Assert.Empty(Orders())
+    End Sub
+
     <Fact>
     Public Sub TypedRowsOfFaxImagesGiveAnOrderEach()
         Dim strFolder As String = NewWorkFolder()
@@ -36,14 +48,12 @@ Public Class SendTests
     Public Sub FaultyTypedRowIsReportedAndNothingIsSent(ByVal strFax As String, ByVal strDoc As String, ByVal strMessage As String)
         NewWorkFolder()
         File.WriteAllText("a.tif", "A")
-        Using form As Form1 = OpenForm()
-            form.TextFAX1.Text = "0311112222"
-            form.TextDOC1.Text = "a.tif"
-            form.TextFAX2.Text = strFax
-            form.TextDOC2.Text = strDoc
-            Assert.Equal({strMessage}, Answering(AddressOf form.CommandOK.PerformClick))
-        End Using
-        Assert.Empty(Orders())
+        AssertRefused(Sub(form)
+                          form.TextFAX1.Text = "0311112222"
+                          form.TextDOC1.Text = "a.tif"
+                          form.TextFAX2.Text = strFax
+                          form.TextDOC2.Text = strDoc
+                      End Sub, strMessage)
     End Sub
 
     <Fact>
@@ -75,12 +85,10 @@ Public Class SendTests
         NewWorkFolder()
         File.WriteAllText("a.tif", "A")
         If strContent IsNot Nothing Then File.WriteAllText(strCsv, strContent)
-        Using form As Form1 = OpenForm()
-            form.OptionCSV.Checked = True
-            form.TextCSV.Text = strCsv
-            Assert.Equal({strMessage}, Answering(AddressOf form.CommandOK.PerformClick))
-        End Using
-        Assert.Empty(Orders())
+        AssertRefused(Sub(form)
+                          form.OptionCSV.Checked = True
+                          form.TextCSV.Text = strCsv
+                      End Sub, strMessage)
     End Sub
 
     <Fact>
