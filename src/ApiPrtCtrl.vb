@@ -323,9 +323,9 @@ Module ApiPrtCtrl
         Dim lReturn As Boolean
         '
         lReturn = True
-        ' The pattern matches every file whose name starts with the document name. For example,
-        ' folder "Out" and document "Fax12" give "Out\Fax12*.*", which also matches "Fax123.tif".
-        strCheckFN = strOutFolder & "\" & strDocName & "*.*"
+        ' The pattern matches the document name with any extension. For example, folder "Out" and
+        ' document "Fax12" give "Out\Fax12.*", which matches "Fax12.tif" but not "Fax123.tif".
+        strCheckFN = strOutFolder & "\" & strDocName & ".*"
 
         ' Dir is called fresh on every pass, so each pass takes the first remaining match. This
         ' works because that file is deleted before the next pass. The loop ends when no file
@@ -356,14 +356,16 @@ Module ApiPrtCtrl
         Dim retVal As String
         '
         retVal = ""
-        strCheckFN = strOutFolder & "\" & strDocName & "*.*"
+        strCheckFN = strOutFolder & "\" & strDocName & ".*"
 
-        Do While Dir(strCheckFN) <> ""
-            fnSRC_Out = strOutFolder & "\" & Dir(strCheckFN)
+        fnSRC_Out = Dir(strCheckFN)
+        Do While fnSRC_Out <> ""
+            fnSRC_Out = strOutFolder & "\" & fnSRC_Out
             If (SUB_CheckReadFile(fnSRC_Out)) Then
                 retVal = fnSRC_Out
                 Exit Do
             End If
+            fnSRC_Out = Dir()
         Loop
         SFCSPRN_GetPrintFileName = retVal
     End Function
@@ -376,10 +378,14 @@ Module ApiPrtCtrl
                 SUB_CheckReadFile = False
             Case Else
                 ' Opening and closing at once only tests read access; file number 1 is free again
-                ' afterwards.
-                FileOpen(1, strFileName, OpenMode.Binary, OpenAccess.Read)
-                FileClose(1)
-                SUB_CheckReadFile = True
+                ' afterwards. A file that is locked or cannot be read gives False.
+                Try
+                    FileOpen(1, strFileName, OpenMode.Binary, OpenAccess.Read)
+                    FileClose(1)
+                    SUB_CheckReadFile = True
+                Catch
+                    SUB_CheckReadFile = False
+                End Try
         End Select
 
     End Function

@@ -160,8 +160,9 @@ Module PrinterRoutines
                     ' since VB is unable to return the installed printers port for an
                     ' OS level printer.                           <---- Fixed at version 4
                     ' 
+                    ' rc is the length of the entry; 0 when the printer is not listed.
                     rc = GetProfileString("Devices", strPrName, "", strDevice, Len(strDevice))
-                    strNewDevice = strPrName & "," & strDevice
+                    If rc > 0 Then strNewDevice = strPrName & "," & Left(strDevice, rc)
                 Case VER_PLATFORM_WIN32_NT
                     Dim strSection, strRoot As String
 
@@ -176,10 +177,12 @@ Module PrinterRoutines
                         lReturnedDirLength = 250
                         iJunk = RegQueryValueExREG_SZ(hKey, strPrName, 0, 0, strDevice, lReturnedDirLength)
                         ' E.g. "winspool,Ne00:" comes back as 15 bytes, and 14 characters are
-                        ' kept.
-                        strDevice = Left(strDevice, lReturnedDirLength - 1) 'ターミネーターの文字列は0;削除
+                        ' kept. A printer that is not listed builds no device string.
+                        If iJunk = ERROR_SUCCESS Then
+                            strDevice = Left(strDevice, lReturnedDirLength - 1) 'ターミネーターの文字列は0;削除
+                            strNewDevice = strPrName & "," & strDevice
+                        End If
                         iJunk = RegCloseKey(hKey)
-                        strNewDevice = strPrName & "," & strDevice
                     End If
             End Select
         Else
