@@ -509,9 +509,9 @@ ErrExit:
 
             ' Input reads one comma-separated field per call, so each record must be exactly
             ' "number, document". A record with an extra field shifts the pairing for every record
-            ' after it.
+            ' after it. A last record with no document field leaves strIXRALIN_FILE empty.
             Input(1, strIXRALIN_FAX_NUM)
-            Input(1, strIXRALIN_FILE)
+            If Not EOF(1) Then Input(1, strIXRALIN_FILE)
             ' iNo is the 1-based record number shown in the error messages.
             iNo = iNo + 1
 
@@ -669,8 +669,9 @@ ErrExit:
                                                 'STARFAXというプリンタが標準になっていない場合は、変更する処理を追加する。
                                                 strCurrentPrinter = PRN_strCurrentPrinter()
                                                 ' The printer name is taken as the text before the
-                                                ' first comma of PRN_strCurrentPrinter's result.
-                                                strnowPrinter = Microsoft.VisualBasic.Left(strCurrentPrinter, InStr(strCurrentPrinter, ",") - 1)
+                                                ' first comma of PRN_strCurrentPrinter's result, or
+                                                ' the whole result when it has no comma.
+                                                strnowPrinter = Microsoft.VisualBasic.Left(strCurrentPrinter, InStr(strCurrentPrinter & ",", ",") - 1)
                                                 If strnowPrinter <> "MEGASOFT STARFAX Engine" Then
                                                     ' bPrinterFlg is set only when the default printer
                                                     ' was actually changed, so ErrExit restores
@@ -743,13 +744,13 @@ ErrExit:
                                             End If
 
                                             ' ShellExecute returns a value greater than 32 on
-                                            ' success, so a value below 32 is treated as failure.
+                                            ' success, so 32 or below is treated as failure.
                                             ' The "print" verb prints through whichever program is
                                             ' associated with the file type, and a show command of
                                             ' 0 keeps its window hidden. "" stands for no
                                             ' parameters, as Mono cannot pass Nothing here.
                                             iStatus = ShellExecute(0, "print", s_strIXRALIN_DATA(lIXRALIN_RecCnt), "", "", 0)
-                                            If iStatus < 32 Then
+                                            If iStatus <= 32 Then
                                                 Result = MsgBox("関連付けによるファイルの印刷処理に失敗しました。", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
                                                 GoTo ErrExit
                                             End If
@@ -862,11 +863,12 @@ ErrExit:
 			
 			' Sender and document info are reset on each pass, so every send order carries exactly
 			' one recipient and one document. Orders created before a failing record remain in
-			' place.
+			' place, but any failure makes the function return False.
 			SFCSSendFax1.ResetSendInfo()
 			retAddSendInfo = SFCSSendFax1.AddSendInfo(s_strIXRALIN_FAX(ArryCntN), "", "", "", "", "", "", "", "", "", "", "", 0, 0, 0)
 			If retAddSendInfo <> 0 Then
                 MsgBox("相手先設定において、メモリエラーが発生しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
+                retBool = False
                 Exit For
             End If
 			
@@ -879,6 +881,7 @@ ErrExit:
 			End If
 			If retAddDocInfo <> 0 Then
                 MsgBox("送信原稿設定において、メモリエラーが発生しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
+                retBool = False
                 Exit For
             End If
 			

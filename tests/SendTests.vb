@@ -79,6 +79,7 @@ Public Class SendTests
     <InlineData("", Nothing, "CSVファイルを指定してください。")>
     <InlineData("orders.csv", Nothing, "CSVファイルが存在しません。")>
     <InlineData("orders.csv", "0311112222,a.tif" & vbCrLf & ",a.tif", "CSVファイルの 2番目のレコードでエラー: FAX番号が指定されていません。")>
+    <InlineData("orders.csv", "0311112222,a.tif" & vbCrLf & "0453334444", "CSVファイルの 2番目のレコードでエラー: 送信データが指定されていません。")>
     <InlineData("orders.csv", "0311112222,missing.tif", "CSVファイルの 1番目のレコードでエラー: 送信データが存在しません。")>
     <InlineData("orders.csv", "", "CSVファイルに有効なレコードが存在しません。")>
     Public Sub FaultyCsvIsReportedAndNothingIsSent(ByVal strCsv As String, ByVal strContent As String, ByVal strMessage As String)
@@ -109,6 +110,19 @@ Public Class SendTests
         Dim strSeed As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed")
         Assert.Equal(File.ReadAllText(Path.Combine(strSeed, "registry.txt")), File.ReadAllText("registry.txt"))
         Assert.Equal(File.ReadAllText(Path.Combine(strSeed, "win.ini")), File.ReadAllText("win.ini"))
+    End Sub
+
+    <Fact>
+    Public Sub OtherDocumentIsPrintedWhenNoPrinterIsTheDefault()
+        NewWorkFolder()
+        File.WriteAllText("win.ini", "[windows]" & vbLf)
+        File.WriteAllText("letter.txt", "Dear customer")
+        Using form As Form1 = OpenForm()
+            form.TextFAX1.Text = "0311112222"
+            form.TextDOC1.Text = "letter.txt"
+            Assert.Equal({" 1 件の送信命令ファイルを作成しました。"}, Answering(AddressOf form.CommandOK.PerformClick))
+        End Using
+        Assert.Contains("ExecFlag=dword:1", File.ReadAllLines("registry.txt"))
     End Sub
 
     <Fact>
