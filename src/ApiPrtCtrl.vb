@@ -131,7 +131,6 @@ Module ApiPrtCtrl
     '
     Public Function SFCSENV_GetSvcRegPathString(ByRef strKey As String, ByRef strDefault As String) As String
         Dim hKey As Integer
-        Dim lValueType As Integer
         Dim strBuffer As String
         '
         Dim lRetVal As Integer
@@ -143,14 +142,14 @@ Module ApiPrtCtrl
 
         ' Reading opens the key read-only and never creates it. If the key is missing, the default
         ' is returned unchanged.
-        lRetVal = RegOpenKeyEx(CStr(HKEY_LOCAL_MACHINE), SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
+        lRetVal = RegOpenKeyEx(HKEY_LOCAL_MACHINE, SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
 
         If lRetVal = ERROR_SUCCESS Then
 
             ' The value is read into 250 NUL characters. On success intEnd holds the bytes
             ' written, including the terminating NUL, so "abc" comes back as 4 and Left keeps
             ' "abc". A value too long for the buffer fails the query and the default is used.
-            strBuffer = New [String](Chr(0), 250)
+            strBuffer = New String(Chr(0), 250)
             'get the value
             intEnd = Len(strBuffer)
 
@@ -179,9 +178,7 @@ Module ApiPrtCtrl
     ''' Stores the path as given. A trailing backslash is removed only when the path is read back.
     ''' </summary>
     Public Function SFCSENV_WriteSvcRegPathString(ByRef strKey As String, ByRef strSet As String) As Boolean
-        Dim xxx As Boolean
-        xxx = SFCSENV_WriteSvcRegString(strKey, strSet)
-        Return xxx
+        Return SFCSENV_WriteSvcRegString(strKey, strSet)
     End Function
 
     ''' <summary>
@@ -189,7 +186,6 @@ Module ApiPrtCtrl
     ''' </summary>
     Public Function SFCSENV_GetSvcRegString(ByRef strKey As String, ByRef strDefault As String) As String
         Dim hKey As Integer
-        Dim lValueType As Integer
         Dim strBuffer As String
         '
         Dim lRetVal As Integer
@@ -199,11 +195,11 @@ Module ApiPrtCtrl
 
         strBuffer = strDefault   'in case we find nothing
 
-        lRetVal = RegOpenKeyEx(CStr(HKEY_LOCAL_MACHINE), SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
+        lRetVal = RegOpenKeyEx(HKEY_LOCAL_MACHINE, SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
 
         If lRetVal = ERROR_SUCCESS Then
 
-            strBuffer = New [String](Chr(0), 250)
+            strBuffer = New String(Chr(0), 250)
             'get the value
             intEnd = Len(strBuffer)
 
@@ -232,9 +228,9 @@ Module ApiPrtCtrl
 
         ' Opens the key, or creates it if it is missing. lValueLength receives the disposition
         ' here and is reused as the byte count below.
-        lRetVal = RegCreateKeyEx(CStr(HKEY_LOCAL_MACHINE), _
+        lRetVal = RegCreateKeyEx(HKEY_LOCAL_MACHINE, _
                                       SFCS_LMKEY_SFCS, _
-                                      0, CStr(0), 0, KEY_WRITE, _
+                                      0, "0", REG_OPTION_NON_VOLATILE, KEY_WRITE, _
                                       secATTR, hKey, lValueLength)
 
         If lRetVal = ERROR_SUCCESS Then
@@ -260,8 +256,6 @@ Module ApiPrtCtrl
     '
     Public Function SFCSENV_GetSvcRegInt(ByRef strKey As String, ByRef lDefault As Int32) As Int32
         Dim hKey As Integer
-        Dim lValueType As Integer
-        Dim lBuffer As Integer
         '
         Dim lRetVal As Integer
         '
@@ -271,7 +265,7 @@ Module ApiPrtCtrl
 
         lData = lDefault   'in case we find nothing
 
-        lRetVal = RegOpenKeyEx(CStr(HKEY_LOCAL_MACHINE), SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
+        lRetVal = RegOpenKeyEx(HKEY_LOCAL_MACHINE, SFCS_LMKEY_SFCS, 0, KEY_READ, hKey)
 
         If lRetVal = ERROR_SUCCESS Then
             ' 4 bytes is the size of a DWORD. lData holds the default until the query writes the
@@ -289,23 +283,20 @@ Module ApiPrtCtrl
     ''' </summary>
     Public Function SFCSENV_WriteRegInt(ByRef strKey As String, ByRef lnSet As Int32) As Boolean
         Dim hKey As Integer
-        Dim lddd As Int32
         Dim lRetVal As Integer
         Dim secATTR As SECURITY_ATTRIBUTES
         Dim lValueLength As Integer
         Dim lStatus As Boolean
 
-        lRetVal = RegCreateKeyEx(CStr(HKEY_LOCAL_MACHINE), _
+        lRetVal = RegCreateKeyEx(HKEY_LOCAL_MACHINE, _
                                       SFCS_LMKEY_SFCS, _
-                                      0, CStr(0), 0, KEY_WRITE, _
+                                      0, "0", REG_OPTION_NON_VOLATILE, KEY_WRITE, _
                                       secATTR, hKey, lValueLength)
 
         If lRetVal = ERROR_SUCCESS Then
 
-            'Set the DWORD value to be stored
-            lddd = 4
-
-            lRetVal = RegSetValueExREG_DWORD(hKey, strKey, 0, RegType.REG_DWORD, lnSet, lddd)
+            'Set the DWORD value to be stored, 4 bytes long
+            lRetVal = RegSetValueExREG_DWORD(hKey, strKey, 0, RegType.REG_DWORD, lnSet, 4)
 
             lRetVal = RegCloseKey(hKey)
             lStatus = True
