@@ -138,8 +138,8 @@ Module PrinterRoutines
     Public Function PRN_iChangeCurrentPrinter(ByRef strPrName As String, ByRef bSTARFAX As Boolean) As Short
 
         Dim hKey As Integer
-        Dim iJunk As Integer
-        Dim lReturnedDirLength As Integer
+        Dim lRetVal As Integer
+        Dim lReturnedDeviceLength As Integer
         Dim strDevice$, strNewDevice$, pSectionName$
 
         Dim rc As Integer
@@ -164,25 +164,23 @@ Module PrinterRoutines
                     rc = GetProfileString("Devices", strPrName, "", strDevice, Len(strDevice))
                     If rc > 0 Then strNewDevice = strPrName & "," & Left(strDevice, rc)
                 Case VER_PLATFORM_WIN32_NT
-                    Dim strSection, strRoot As String
+                    Dim strSection As String
 
-                    strRoot = CStr(HKEY_CURRENT_USER)
                     strSection = "Software\Microsoft\Windows NT\CurrentVersion\Devices"
                     ' On NT the Devices list is under HKEY_CURRENT_USER and is opened read-only.
-                    ' The CStr/CInt round trip gives back the same handle value.
-                    rc = RegOpenKeyEx(CInt(strRoot), strSection, 0, KEY_READ, hKey)
-                    If rc = 0 Then
+                    rc = RegOpenKeyEx(HKEY_CURRENT_USER, strSection, 0, KEY_READ, hKey)
+                    If rc = ERROR_SUCCESS Then
                         ' This is the buffer size going in, and the byte count written, including
                         ' the terminator, coming out.
-                        lReturnedDirLength = 250
-                        iJunk = RegQueryValueExREG_SZ(hKey, strPrName, 0, 0, strDevice, lReturnedDirLength)
+                        lReturnedDeviceLength = 250
+                        lRetVal = RegQueryValueExREG_SZ(hKey, strPrName, 0, 0, strDevice, lReturnedDeviceLength)
                         ' E.g. "winspool,Ne00:" comes back as 15 bytes, and 14 characters are
                         ' kept. A printer that is not listed builds no device string.
-                        If iJunk = ERROR_SUCCESS Then
-                            strDevice = Left(strDevice, lReturnedDirLength - 1) 'ターミネーターの文字列は0;削除
+                        If lRetVal = ERROR_SUCCESS Then
+                            strDevice = Left(strDevice, lReturnedDeviceLength - 1) 'ターミネーターの文字列は0;削除
                             strNewDevice = strPrName & "," & strDevice
                         End If
-                        iJunk = RegCloseKey(hKey)
+                        lRetVal = RegCloseKey(hKey)
                     End If
             End Select
         Else
@@ -195,15 +193,13 @@ Module PrinterRoutines
             '  WIn.iniを変えます。
             rc = WriteProfileString("windows", "device", strNewDevice)
             '  Force an update in the system.
-            Dim pString As String
-            pString = CStr("windows")
             Select Case sVersion.dwPlatformId
                 Case VER_PLATFORM_WIN32_WINDOWS
                     ' The 9x family passes the section name as lParam and NT passes 0. Each window
                     ' gets up to 1000 ms.
-                    rc = SendMessageTimeout_WINDOWS(HWND_BROADCAST, WM_WININICHANGE, 0, pString, 0, 1000, lpdwResult)
+                    rc = SendMessageTimeout_WINDOWS(HWND_BROADCAST, WM_WININICHANGE, 0, pSectionName, SMTO_NORMAL, 1000, lpdwResult)
                 Case VER_PLATFORM_WIN32_NT
-                    rc = SendMessageTimeout_NT(HWND_BROADCAST, WM_WININICHANGE, 0, 0, 0, 1000, lpdwResult)
+                    rc = SendMessageTimeout_NT(HWND_BROADCAST, WM_WININICHANGE, 0, 0, SMTO_NORMAL, 1000, lpdwResult)
             End Select
             ' The results of the write and the broadcast are not checked; 0 only means a device
             ' string was built.
