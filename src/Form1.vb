@@ -97,13 +97,13 @@ Friend Class Form1
             Me.Close()
             End
         End If
-        If SFCSEnv1.CheckInstall() <> 0 Then
+        If SFCSEnv1.CheckInstall() <> SFCSENV_SUCCESS Then
             Result = MsgBox("STARFAX がインストールされていない、" & vbCrLf & _
                 "もしくは STARFAX 環境設定プログラム でフォルダ環境が設定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
             Me.Close()
             End
         End If
-        If SFCSEnv1.CheckSubFolder(0) <> 0 Then
+        If SFCSEnv1.CheckSubFolder(SFCSENV_SMODE_SENDMIS) <> SFCSENV_SUCCESS Then
             Result = MsgBox("送信命令フォルダが存在しません。" & vbCrLf & _
                 "STARFAX を１度起動することにより、" & vbCrLf & _
                 "送信命令フォルダが作成されます。", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
@@ -112,11 +112,10 @@ Friend Class Form1
         End If
         ' A stopped service is only a warning, because send order files can still be written and
         ' will be processed later.
-        If SFCSEnv1.CheckServiceStatus = 0 Then
+        If SFCSEnv1.CheckServiceStatus = SFCSENV_SERVICE_STOP Then
             Result = MsgBox("STARFAX が動作していないので、" & vbCrLf & "送信命令ファイルを作成しても、実際に送信動作は行われません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
         End If
-        ' &H804 is OFN_PATHMUSTEXIST (&H800) Or OFN_HIDEREADONLY (&H4).
-        s_ofnOPENFILE.flags = &H804
+        s_ofnOPENFILE.flags = OFN_PATHMUSTEXIST Or OFN_HIDEREADONLY
         ' GetOpenFileNameA requires lStructSize to hold the size of the structure.
         s_ofnOPENFILE.lStructSize = Len(s_ofnOPENFILE)
         s_ofnOPENFILE.hwndOwner = 0
@@ -653,7 +652,7 @@ ErrExit:
                                                 If bBackFlg = True Then
                                                     SFCSENV_WriteSvcRegString("DocName", IXRALIN_DOCNAME)
                                                     ' ExecFlag must be 0 here; otherwise SetupPrinter
-                                                    ' fails with status 10.
+                                                    ' fails with SFCSPRINTER_ERR_REG_ExecFlag.
                                                     SFCSENV_WriteRegInt("ExecFlag", 0)
                                                 End If
                                                 If bBackFlg = False Then
@@ -687,35 +686,35 @@ ErrExit:
                                             ' SetupPrinter is called again for each printed
                                             ' document, before ShellExecute, so that the printer
                                             ' driver writes that document's TIFF into strTempPath.
-                                            ' Status 13 shows that the driver's output folder must
-                                            ' differ from this folder, which is why two separate
-                                            ' folders are created above.
+                                            ' SFCSPRINTER_ERR_REG_SameOutFolder shows that the
+                                            ' driver's output folder must differ from this folder,
+                                            ' which is why two separate folders are created above.
                                             iStatus = SFCSSendFax1.SetupPrinter(strTempPath, "")
-                                            If iStatus <> 0 Then
-                                                If iStatus = 1 Then
+                                            If iStatus <> SFCSPRINTER_SUCCESS Then
+                                                If iStatus = SFCSPRINTER_ERR_PARAM_Folder Then
                                                     Result = MsgBox("パラメータエラー: TIFFファイルを作成するフォルダが指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 2 Then
+                                                If iStatus = SFCSPRINTER_ERR_PARAM_NoFolder Then
                                                     Result = MsgBox("パラメータエラー: TIFFファイルを作成するフォルダが存在しません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 10 Then
+                                                If iStatus = SFCSPRINTER_ERR_REG_ExecFlag Then
                                                     Result = MsgBox("プリンタドライバ動作設定値(レジストリ)エラー:" & vbCrLf & _
                                                         "このメソッドを正常に動作させるには、プログラム実行フラグを0にする必要があります。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 11 Then
+                                                If iStatus = SFCSPRINTER_ERR_REG_OutFolder Then
                                                     Result = MsgBox("プリンタドライバ動作設定値(レジストリ)エラー:" & vbCrLf & _
                                                         "このメソッドを正常に動作させるには、ファイル出力フォルダを指定する必要があります。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 12 Then
+                                                If iStatus = SFCSPRINTER_ERR_REG_NoOutFolder Then
                                                     Result = MsgBox("プリンタドライバ動作設定値(レジストリ)エラー:" & vbCrLf & _
                                                         "ファイル出力フォルダに指定されているフォルダが存在しません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 13 Then
+                                                If iStatus = SFCSPRINTER_ERR_REG_SameOutFolder Then
                                                     Result = MsgBox("プリンタドライバ動作設定値(レジストリ)エラー:" & vbCrLf & _
                                                         "ファイル出力フォルダに指定されているフォルダと" & vbCrLf & _
                                                         "TIFFファイルを作成するフォルダが同じです。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
-                                                If iStatus = 14 Then
+                                                If iStatus = SFCSPRINTER_ERR_REG_ClsOutFolder Then
                                                     Result = MsgBox("プリンタドライバ動作設定値(レジストリ)エラー:" & vbCrLf & _
                                                         "ファイル出力フォルダ内のクリアに失敗しました。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                                                 End If
@@ -866,7 +865,7 @@ ErrExit:
 			' place, but any failure makes the function return False.
 			SFCSSendFax1.ResetSendInfo()
 			retAddSendInfo = SFCSSendFax1.AddSendInfo(s_strIXRALIN_FAX(ArryCntN), "", "", "", "", "", "", "", "", "", "", "", 0, 0, 0)
-			If retAddSendInfo <> 0 Then
+			If retAddSendInfo <> SFCSSENDFAX_SUCCESS Then
                 MsgBox("相手先設定において、メモリエラーが発生しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
                 retBool = False
                 Exit For
@@ -879,67 +878,67 @@ ErrExit:
 			Else
 				retAddDocInfo = SFCSSendFax1.AddDocInfo(s_strIXRALIN_DATA(ArryCntN))
 			End If
-			If retAddDocInfo <> 0 Then
+			If retAddDocInfo <> SFCSSENDFAX_SUCCESS Then
                 MsgBox("送信原稿設定において、メモリエラーが発生しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, s_cstTITLE)
                 retBool = False
                 Exit For
             End If
 			
-			' Parameter 1 marks a TIFF produced by the printer driver; 0 is used for a file that
-			' is sent as the user supplied it.
+			' A TIFF produced by the printer driver is marked to be deleted with the order; a file
+			' that the user supplied is kept.
 			If s_bIXRALIN_Print(ArryCntN) = True Then
-				SFCSSendFax1.SetDocInfoParam(1)
+				SFCSSendFax1.SetDocInfoParam(SFCSSENDFAX_DOCPAPAME_DELETE)
 			Else
-				SFCSSendFax1.SetDocInfoParam(0)
+				SFCSSendFax1.SetDocInfoParam(SFCSSENDFAX_DOCPAPAME_NO)
 			End If
 			
 			retMakeSendMission = SFCSSendFax1.MakeSendMission("", "", "", "")
 			' The first MakeSendMission error stops the loop and makes the function return False.
-			If retMakeSendMission = 0 Then
+			If retMakeSendMission = SFCSSENDFAX_SUCCESS Then
 				retBool = True
 			Else
 				
-				If retMakeSendMission = 1 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_NoMisFolder Then
                     MsgBox("送信命令フォルダが存在しません", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 2 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_GetMisFolder Then
                     MsgBox("送信命令フォルダの取得に失敗しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 3 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_GetTempFolder Then
                     MsgBox("一時フォルダの取得に失敗しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 4 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_GetTempFile Then
                     MsgBox("一時ファイルの取得に失敗しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 5 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_MakeMisName Then
                     MsgBox("送信命令ファイル名の作成に失敗しました", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 100 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_INFO Then
                     MsgBox("パラメータエラー: 送信命令ファイル作成情報が指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 101 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_SENDNUM Then
                     MsgBox("パラメータエラー: 相手先数の指定が 0 です。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 102 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_SENDINFO Then
                     MsgBox("パラメータエラー: 相手先情報が指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 103 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_FAX Then
                     MsgBox("パラメータエラー: FAX番号が指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 104 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_DOCorCOVER Then
                     MsgBox("パラメータエラー: 送信原稿ファイル、送付状ファイルが、ともに指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
-				If retMakeSendMission = 105 Then
+				If retMakeSendMission = SFCSSENDFAX_ERR_PARAM_DOCNAME Then
                     MsgBox("パラメータエラー: 送信原稿ファイル名が指定されていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, s_cstTITLE)
                 End If
 				
