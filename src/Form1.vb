@@ -150,11 +150,11 @@ Friend Class Form1
         Dim icIXRALIN_FAXNum(3) As String
         Dim icIXRALIN_FileName(3) As String
         Dim strCsvFilename As String
-        Dim bLogCreateFlg As Boolean
+        Dim bDeleteTiffFlg As Boolean
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-        bLogCreateFlg = True
+        bDeleteTiffFlg = True
 
         ' The four record arrays are reset to one element and the count to 0. Index n in every
         ' array refers to the same record, and each array is grown in step with the others as
@@ -228,23 +228,23 @@ Friend Class Form1
             GoTo ErrExit
         End If
 
-        ' bLogCreateFlg decides whether the TIFF files printed by ConvertTIFFFile are deleted at
-        ' ErrExit. They are kept only when SendFAX returns True.
-        bLogCreateFlg = False
+        ' The TIFF files printed by ConvertTIFFFile are deleted at ErrExit unless SendFAX returns
+        ' True.
+        bDeleteTiffFlg = False
         RetBool = SendFAX()
         If RetBool = True Then
-            bLogCreateFlg = False
+            bDeleteTiffFlg = False
         Else
-            bLogCreateFlg = True
+            bDeleteTiffFlg = True
         End If
-        If bLogCreateFlg = False Then
+        If bDeleteTiffFlg = False Then
             Result = MsgBox(Str(s_lIXRALIN_Rec) & " 件の送信命令ファイルを作成しました。", MsgBoxStyle.OkOnly, s_cstTITLE)
         End If
 
-' The success path also reaches this label; files are deleted only when bLogCreateFlg is still
+' The success path also reaches this label; files are deleted only when bDeleteTiffFlg is still
 ' True.
 ErrExit:
-        If bLogCreateFlg = True Then
+        If bDeleteTiffFlg = True Then
             For I = 0 To s_lIXRALIN_Rec - 1
                 ' Only entries with s_bIXRALIN_Print set have a TIFF file of their own; the other
                 ' entries refer to the user's original documents, which are never deleted.
@@ -570,7 +570,7 @@ ErrExit:
 	Public Function ConvertTIFFFile() As Boolean
 
         Dim Result As Boolean
-        Dim retBool As String
+        Dim retBool As Boolean
         Dim lIXRALIN_RecCnt As Integer
         Dim strExt As String
         Dim iStatus As Integer
@@ -580,12 +580,12 @@ ErrExit:
         Dim strCurrentPrinter As String
         Dim strTempPath As String
         Dim strOutFolder As String
-        Dim strDocName As String
         Dim strBackDocName As String
+        Dim strBackOutFolder As String
         Dim lBackExecFlag As Integer
         Dim bBackFlg As Boolean
         Dim TopForm As Integer
-        Dim WinCap As String
+        Dim WinClass As String
 
         Dim bPrinterFlg As Boolean
 
@@ -620,28 +620,28 @@ ErrExit:
 
                                                 strTempPath = ""
                                                 strOutFolder = ""
-                                                strDocName = ""
                                                 strBackDocName = ""
+                                                strBackOutFolder = ""
                                                 lBackExecFlag = 0
 
                                                 strTempPath = "C:\IXRALINDat"
                                                 If Microsoft.VisualBasic.Dir(strTempPath, _
                                                                     FileAttribute.Directory) = "" Then
-                                                    MkDir((strTempPath))
+                                                    MkDir(strTempPath)
                                                 End If
 
                                                 strOutFolder = "C:\IXRALINOutFolder"
                                                 If Microsoft.VisualBasic.Dir(strOutFolder, _
                                                                     FileAttribute.Directory) = "" Then
-                                                    MkDir((strOutFolder))
+                                                    MkDir(strOutFolder)
                                                 End If
 
                                                 ' The current OutFolder, DocName and ExecFlag values
                                                 ' are saved here so that ErrExit can write them back
                                                 ' after the last document, on success and on failure
                                                 ' alike.
-                                                strBackDocName = SFCSENV_GetSvcRegPathString("OutFolder", "")
-                                                strDocName = SFCSENV_GetSvcRegString("DocName", "")
+                                                strBackOutFolder = SFCSENV_GetSvcRegPathString("OutFolder", "")
+                                                strBackDocName = SFCSENV_GetSvcRegString("DocName", "")
                                                 lBackExecFlag = SFCSENV_GetSvcRegInt("ExecFlag", 0)
 
                                                 ' Only the result of the OutFolder write is checked.
@@ -728,10 +728,10 @@ ErrExit:
                                             ' queues WM_CLOSE and returns at once, so the window
                                             ' is given 2 seconds to close before printing starts.
                                             If CompareString(strExt, ".PDF", True) = 0 Then
-                                                WinCap = "AcrobatSDIWindow"
+                                                WinClass = "AcrobatSDIWindow"
                                                 ' Mono cannot pass Nothing as a String of a Declare,
                                                 ' so "" stands for any window name.
-                                                TopForm = FindWindow(WinCap, "")
+                                                TopForm = FindWindow(WinClass, "")
                                                 If TopForm <> 0 Then
                                                     PostMessage(TopForm, WM_CLOSE, 0, 0)
 
@@ -798,16 +798,14 @@ ErrExit:
         End If
 
         If bBackFlg = True Then
-            SFCSENV_WriteSvcRegString("OutFolder", strBackDocName)
-            SFCSENV_WriteSvcRegString("DocName", strDocName)
+            SFCSENV_WriteSvcRegString("OutFolder", strBackOutFolder)
+            SFCSENV_WriteSvcRegString("DocName", strBackDocName)
             SFCSENV_WriteRegInt("ExecFlag", lBackExecFlag)
 
             bBackFlg = False
         End If
 
-        ' retBool is declared as String and holds the text "True" or "False"; CBool converts it
-        ' back to Boolean.
-        ConvertTIFFFile = CBool(retBool)
+        ConvertTIFFFile = retBool
 
     End Function
 	'-------------------------------------------------------------------------------
